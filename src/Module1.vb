@@ -88,7 +88,7 @@ Module Module1
         End If
         If WinStreak > BestWinStreak Then
             BestWinStreak = WinStreak
-            SetXMLSetting(5, BestWinStreak.ToString)
+            SetXMLSetting(9, BestWinStreak.ToString)
         End If
 
         GamesPlayed += 1
