@@ -133,4 +133,10 @@ Public Class Form1
         DealCards()
     End Sub
 
+    Private Sub MenuItem3_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MenuItem3.Click
+        Dim myStats As New frmStats
+        myStats.ShowDialog()
+        myStats.Dispose()
+    End Sub
+
 End Class

@@ -167,6 +167,34 @@ Public Class GameTests
         Assert.Equal(1, CInt(GameTimer.TotalSeconds))
     End Sub
 
+    <Fact()> Public Sub StatisticsShowTheFiguresAndOKClosesTheWindow()
+        GamesWon = 7
+        GamesPlayed = 9
+        QuickestGame = 125
+        Dim Shown As String = ""
+        'The statistics window is modal, so a timer reads it and presses OK, and closes it if OK did not
+        Dim ReadStats As New Timer
+        ReadStats.Interval = 100
+        AddHandler ReadStats.Tick, Sub()
+                                       For Each OpenForm As Form In Application.OpenForms
+                                           If TypeOf OpenForm Is frmStats Then
+                                               If Shown <> "" Then
+                                                   Shown = "OK left the window open"
+                                                   OpenForm.Close()
+                                                   Exit For
+                                               End If
+                                               Shown = OpenForm.Controls("lblWinsPercent").Text & " " & OpenForm.Controls("lblFastestWin").Text
+                                               CType(OpenForm.Controls("Button1"), Button).PerformClick()
+                                               Exit For
+                                           End If
+                                       Next
+                                   End Sub
+        ReadStats.Start()
+        frmMain.MenuItem3.PerformClick()
+        ReadStats.Dispose()
+        Assert.Equal("77.78% 02:05", Shown)
+    End Sub
+
     <Fact()> Public Sub ReadTextFileJoinsTheLinesWithCrLf()
         Dim FileName As String = Path.GetTempFileName()
         File.WriteAllText(FileName, "one" & vbLf & "two" & vbCrLf & "three" & vbCrLf)
