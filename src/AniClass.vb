@@ -51,7 +51,7 @@ Public Class AniClass
             End If
             AniLoop = 1
             AniLoop += 1
-        ElseIf AniLoop = NumSteps Then      'End Animation
+        ElseIf AniLoop >= NumSteps Then      'End Animation
             Cards(CardNum).Left = EndPos.X
             Cards(CardNum).Top = EndPos.Y
             AniTimer.Enabled = False

@@ -116,6 +116,7 @@ Public Class Card
             Dim DestR As New Rectangle((startX), 0, CardWidth, CardHeight)
             Dim tmpRec As Rectangle = DestR
             tmpGraphic.DrawImage(DeckFront, 0, 0, tmpRec, GraphicsUnit.Pixel)
+            tmpGraphic.Dispose()
             myBG = tmpBitMap
         End Set
     End Property

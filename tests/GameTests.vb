@@ -114,6 +114,8 @@ Public Class GameTests
         CardInPlay = 5
         Cards(2).FullValue = "6S"
         Cards(2).MyPoints = 0
+        'A last card 16 px from the pile still ends its move
+        Cards(2).Location = Cards(51).Location + New Size(16, 0)
         ClickCard(2)
         WaitFor(Function() frmMain.lblWinLose.Visible)
         Assert.Equal("You Win!", frmMain.lblWinLose.Text)
