@@ -140,9 +140,8 @@ Public Class Card
     End Property
 
     Private Sub Card_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Click
-        Const True1 = True
         If InStack = False Then
-            If FaceUp = True1 Then
+            If FaceUp = True Then
                 ' A face-up card is taken when it is one rank above or below CardInPlay. A
                 ' difference of 12 lets ace and king join.
                 If Abs(CardInPlay - NumValue) = 1 Then TakeCard()
@@ -212,12 +211,11 @@ Public Class Card
     ''' </summary>
     Private Sub CheckIfLost()
         'Check for still valid game....
-        Const True1 = True
         If CardsRemaining = 0 Then
             Dim LoopCount As Integer = 0
             Dim OnePlayLeft As Boolean
             Do While LoopCount <= 51
-                If Cards(LoopCount).OnTable = True1 And Cards(LoopCount).FaceUp = True1 Then
+                If Cards(LoopCount).OnTable = True And Cards(LoopCount).FaceUp = True Then
                     If Abs(CardInPlay - Cards(LoopCount).NumValue) = 1 Then OnePlayLeft = True
                     If Abs(CardInPlay - Cards(LoopCount).NumValue) = 12 Then OnePlayLeft = True
                     If Abs(CardInPlay - Cards(LoopCount).NumValue) > 80 Then OnePlayLeft = True
