@@ -113,9 +113,8 @@ Public Class Card
                     startX = NumValue * CardWidth + CardWidth * 39
             End Select
             startX = startX - CardWidth
-            Dim DestR As New Rectangle((startX), 0, CardWidth, CardHeight)
-            Dim tmpRec As Rectangle = DestR
-            tmpGraphic.DrawImage(DeckFront, 0, 0, tmpRec, GraphicsUnit.Pixel)
+            Dim SourceRect As New Rectangle(startX, 0, CardWidth, CardHeight)
+            tmpGraphic.DrawImage(DeckFront, 0, 0, SourceRect, GraphicsUnit.Pixel)
             tmpGraphic.Dispose()
             myBG = tmpBitMap
         End Set
