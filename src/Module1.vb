@@ -130,7 +130,6 @@ Module Module1
         Dim fileNum As Integer
         Dim FileContents As String
         fileNum = FreeFile()
-        fileNum = FreeFile()
         FileOpen(fileNum, file2read, OpenMode.Input, OpenAccess.Default, OpenShare.Default)
 
         Dim OneLine As String
@@ -143,8 +142,6 @@ Module Module1
         ReadTextFile = FileContents.Substring(0, FileContents.Length - ControlChars.CrLf.Length)
 
 
-        Dim fileNo(0) As Integer
-        fileNo(0) = fileNum
-        FileClose(fileNo) ' one file
+        FileClose(fileNum)
     End Function
 End Module
